@@ -160,8 +160,8 @@ Partial Class admin_securitygroups_clonepermissions
 
 #Region "Button Events"
     Protected Sub CloneButton_Click(sender As Object, e As System.EventArgs) Handles CloneButton.Click
-        ' Both lists need a selection. Otherwise SelectedItem is Nothing and reading its
-        ' attributes throws.
+        ' Both lists need a selection. Without one there is nothing to clone.
+        If SourceSecurityGroups.SelectedItem Is Nothing OrElse DestinationSecurityGroups.SelectedItem Is Nothing Then Exit Sub
         Passwordstate.Clone.CloneSecurityGroupsPermissions(SourceSecurityGroups.SelectedValue, SourceSecurityGroups.SelectedItem.Attributes("SourceSecurityGroupName"), DestinationSecurityGroups.SelectedValue, DestinationSecurityGroups.SelectedItem.Attributes("DestinationSecurityGroupName"), DestinationSecurityGroups.SelectedItem.Attributes("ADSecurityGroup"))
         System.Threading.Thread.Sleep(1000)
 

@@ -58,6 +58,9 @@ Public Class ClonePermissionsTests
 
     <Fact>
     Public Sub CloneGivesTheDestinationTheSourcePermissionsWithItsOwnDirectoryFlag()
+        browser.Post("CloneButton", "SourceSecurityGroups", "1")
+        Assert.Equal(HttpStatusCode.OK, browser.Response.StatusCode)
+        Assert.DoesNotContain("processComplete();", browser.Html)
         browser.Post("CloneButton", "SourceSecurityGroups", "1", "DestinationSecurityGroups", "2")
         Assert.Contains("processComplete();", browser.Html)
         Assert.Equal("10|1|View" & vbLf & "11|1|Modify" & vbLf & "12|1|Admin" & vbLf,

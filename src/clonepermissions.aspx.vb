@@ -46,23 +46,23 @@ Partial Class admin_securitygroups_clonepermissions
         Dim i As Integer = 0
         For Each objRow As DataRow In objSiteDataTable.Rows
 
-            Dim objRadListBoxItem As New Telerik.Web.UI.RadComboBoxItem()
+            Dim objRadComboBoxItem As New Telerik.Web.UI.RadComboBoxItem()
 
-            objRadListBoxItem.Text = objRow.Item("SiteLocation").ToString()
-            objRadListBoxItem.Value = objRow.Item("SiteID")
+            objRadComboBoxItem.Text = objRow.Item("SiteLocation").ToString()
+            objRadComboBoxItem.Value = objRow.Item("SiteID")
 
-            Sites.Items.Insert(i, objRadListBoxItem)
+            Sites.Items.Insert(i, objRadComboBoxItem)
             i = i + 1
         Next
 
-        Dim objRadListBoxItem2 As New Telerik.Web.UI.RadComboBoxItem()
+        Dim objRadComboBoxItem2 As New Telerik.Web.UI.RadComboBoxItem()
 
-        objRadListBoxItem2.Text = "Internal"
-        objRadListBoxItem2.Value = "0"
+        objRadComboBoxItem2.Text = "Internal"
+        objRadComboBoxItem2.Value = "0"
 
         ' Internal is inserted at index 0 after the loop, so it lists first ahead of the site
         ' rows. Its value "0" is what QuerySecurityGroups matches against SiteID.
-        Sites.Items.Insert(0, objRadListBoxItem2)
+        Sites.Items.Insert(0, objRadComboBoxItem2)
         Sites.DataBind()
 
         objSiteDataTable.Dispose()
@@ -85,7 +85,7 @@ Partial Class admin_securitygroups_clonepermissions
 
         ' Only rows whose SiteID equals this selected value are kept. The site filter is applied
         ' in the loop below, not in the query.
-        Dim intSiteID As String = Sites.SelectedValue
+        Dim strSiteID As String = Sites.SelectedValue
         SourceSecurityGroups.Items.Clear()
         DestinationSecurityGroups.Items.Clear()
 
@@ -97,7 +97,7 @@ Partial Class admin_securitygroups_clonepermissions
         If objDataTable.Rows.Count > 0 Then
 
             For Each objRow As DataRow In objDataTable.Rows
-                If objRow.Item("SiteID") = intSiteID Then
+                If objRow.Item("SiteID") = strSiteID Then
 
                     Dim strNameValuePair As String = ""
 

@@ -20,7 +20,7 @@ Partial Class admin_securitygroups_clonepermissions
 
             ' The session is extended to 1440 minutes while on this page. The back button sets it
             ' to 10 again.
-            Me.Session.Timeout = "1440"
+            Me.Session.Timeout = 1440
 
             ' Check user is in the appropriate security admin role for this section of the site.
             If Not Passwordstate.SecurityAdmin.QueryIfSecurityAdminRole("PS Security Groups") Then
@@ -72,7 +72,7 @@ Partial Class admin_securitygroups_clonepermissions
 #Region "Buttons"
     ' Back button clicked
     Protected Sub BackButton_Click(sender As Object, e As System.EventArgs) Handles BackButton.Click
-        Session.Timeout = "10"
+        Session.Timeout = 10
         Response.Redirect("default.aspx")
     End Sub
 #End Region
@@ -81,7 +81,7 @@ Partial Class admin_securitygroups_clonepermissions
     Public Sub QuerySecurityGroups()
         Dim strSearchCriteria As String = ""
         Dim strExceptionCriteria As String = ""
-        Dim objDataTable As New DataTable
+        Dim objDataTable As DataTable
 
         ' Only rows whose SiteID equals this selected value are kept. The site filter is applied
         ' in the loop below, not in the query.
@@ -171,10 +171,9 @@ Partial Class admin_securitygroups_clonepermissions
         tbDestinationSecurityGroups.Text = ""
         QuerySecurityGroups()
 
-        Dim builder As String = "processComplete();"
         ' Registered as a startup script, so it runs in the browser after this postback's response
         ' loads.
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "RunJavascript", builder.ToString(), True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "RunJavascript", "processComplete();", True)
 
     End Sub
 #End Region
